@@ -269,6 +269,36 @@ Module modGlobal
         Return chipherText
     End Function
 
+    'test the validator connection; the next test waits ConnTimeout seconds from now
+    Public Function TestConnect(ByVal ip As String, ByVal port As String) As Boolean
+        ConnTime = Now
+        Try
+            Using client As New System.Net.Sockets.TcpClient()
+                client.Connect(ip, Integer.Parse(port.Trim))
+                Return client.Connected
+            End Using
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    'send one command on the validator's command port and return its reply line ("" when none comes)
+    Public Function ScannerCommand(ByVal cmd As String) As String
+        Try
+            Using client As New System.Net.Sockets.TcpClient()
+                client.Connect(strScannerIP, Integer.Parse(strScannerPort.Trim))
+                client.ReceiveTimeout = 2000
+                Dim buffer As Byte() = System.Text.Encoding.ASCII.GetBytes(cmd)
+                client.GetStream().Write(buffer, 0, buffer.Length)
+                Dim reply As String = New StreamReader(client.GetStream(), System.Text.Encoding.ASCII).ReadLine()
+                If reply Is Nothing Then Return ""
+                Return reply
+            End Using
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
     'save Reference to Ini-File
     Public Sub SaveReference(ByVal RefTxt As String)
 

@@ -1,0 +1,6 @@
+''' <summary>
+''' Colours shared by the forms.
+''' </summary>
+Module myColor
+    Public LabelBackColor As Color = Color.Gray
+End Module
