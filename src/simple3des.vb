@@ -25,13 +25,13 @@ Public NotInheritable Class simple3des
     End Function
 
     Public Function DecryptData(ByVal encryptedtext As String) As String
-        Dim encryptedBytes() As Byte
+        ' Bad Base64, and under Mono a length that is no whole block, throw other exceptions.
         Try
-            encryptedBytes = Convert.FromBase64String(encryptedtext)
-        Catch ex As FormatException
-            Throw New CryptographicException(ex.Message)
+            Dim encryptedBytes() As Byte = Convert.FromBase64String(encryptedtext)
+            Dim plaintext() As Byte = TripleDes.CreateDecryptor().TransformFinalBlock(encryptedBytes, 0, encryptedBytes.Length)
+            Return Text.Encoding.Unicode.GetString(plaintext)
+        Catch ex As Exception When Not TypeOf ex Is CryptographicException
+            Throw New CryptographicException(ex.Message, ex)
         End Try
-        Dim plaintext() As Byte = TripleDes.CreateDecryptor().TransformFinalBlock(encryptedBytes, 0, encryptedBytes.Length)
-        Return Text.Encoding.Unicode.GetString(plaintext)
     End Function
 End Class
