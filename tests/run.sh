@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# Builds cqvalidate and its tests and runs them under Mono, with the kernel32 stand-in beside
+# them, MariaDB prepared by stubs/db.sh, and Xvfb when there is no display.
+set -e
+cd "$(dirname "$0")/.."
+dotnet build -nologo -v q tests/cqvalidate.Tests.vbproj
+out=tests/bin/Debug/net48
+gcc -shared -fPIC -o "$out/libkernel32.so" stubs/kernel32.c
+bash stubs/db.sh
+if [ -z "$DISPLAY" ]; then
+  Xvfb :98 -screen 0 1600x1200x24 &
+  trap 'kill $!' EXIT
+  export DISPLAY=:98
+  sleep 1
+fi
+cd "$out"
+MONO_IOMAP=all mono "$(ls -d ~/.nuget/packages/nunit.consolerunner/*/tools | tail -1)/nunit3-console.exe" \
+  cqvalidate.Tests.dll --inprocess --noresult
