@@ -11,8 +11,8 @@ if [ -z "$DISPLAY" ]; then
   Xvfb :98 -screen 0 1600x1200x24 &
   trap 'kill $!' EXIT
   export DISPLAY=:98
-  sleep 1
+  while [ ! -e /tmp/.X11-unix/X98 ]; do sleep 0.2; done
 fi
 cd "$out"
-MONO_IOMAP=all mono "$(ls -d ~/.nuget/packages/nunit.consolerunner/*/tools | tail -1)/nunit3-console.exe" \
+mono "$(ls -d ~/.nuget/packages/nunit.consolerunner/*/tools | tail -1)/nunit3-console.exe" \
   cqvalidate.Tests.dll --inprocess --noresult
