@@ -71,6 +71,9 @@ Public Class FormMain
         ' The result is not kept here; Timer1 sets bScannerConnect on a later tick.
         TestConnect(strScannerIP, strScannerPort)
 
+        mainThread = New Thread(AddressOf mainRequestLoop)
+        mainThread.IsBackground = True
+        mainThread.Start()
     End Sub
 
     Public Sub MyCon_DataReceived(ByVal Message As String)
@@ -364,7 +367,7 @@ Public Class FormMain
         listener = New HttpListener()
         ' The "+" host binds every host name on port 8080. HttpListener needs a URL reservation or
         ' elevated rights for this; if Start fails, the Catch ends the loop with no message.
-        listener.Prefixes.Add("Http://+:" + Port.ToString() + "/CQValidate/")
+        listener.Prefixes.Add("http://+:" + Port.ToString() + "/CQValidate/")
         Try
 
             listener.Start()
@@ -399,7 +402,7 @@ Public Class FormMain
                 Dim imgDirectory As String = Path.GetFullPath(Path.Combine(baseDirectory, "img")).TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar
                 ' For a bare "img" request cmd(1) does not exist; the IndexOutOfRangeException
                 ' lands in the Catch, which returns an empty body.
-                filepath = Path.GetFullPath(Path.Combine(baseDirectory, "img\" + cmd(1)))
+                filepath = Path.GetFullPath(Path.Combine(baseDirectory, "img", cmd(1)))
                 ' GetFullPath resolves ".." segments first, so any name that ends up outside the
                 ' img folder gets an empty body.
                 If Not filepath.StartsWith(imgDirectory, StringComparison.OrdinalIgnoreCase) Then
