@@ -14,8 +14,8 @@ gcc -shared -fPIC -o "$out/libkernel32.so" stubs/kernel32.c
 bash stubs/db.sh
 trap 'pkill -P $$' EXIT
 
-# the web interface's baseDirectory, C:\cqmas\webinterface, as a folder of that name
-web="$out/C:\\cqmas\\webinterface"
+# the web interface's baseDirectory, C:\cqmas\webinterface: under MONO_IOMAP=all this folder
+web="$out/C:/cqmas/webinterface"
 mkdir -p "$web/img"
 ln -sf "$root/src/webinterface/CQValidate.html" "$web/CQValidate.html"
 

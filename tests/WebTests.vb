@@ -29,7 +29,8 @@ Public Class WebTests
 
     <Test>
     Public Sub ImgGivesTheFileOrAnEmptyBody()
-        Dim img As String = Path.Combine("C:\cqmas\webinterface", "img")
+        ' Under MONO_IOMAP=all the program's C:\cqmas\webinterface is this relative folder.
+        Dim img As String = "C:/cqmas/webinterface/img"
         Directory.CreateDirectory(img)
         Dim bytes As Byte() = {137, 80, 78, 71, 1, 2, 3}
         File.WriteAllBytes(Path.Combine(img, "scan.png"), bytes)
