@@ -9,7 +9,7 @@ gcc -shared -fPIC -o "$out/libkernel32.so" stubs/kernel32.c
 bash stubs/db.sh
 if [ -z "$DISPLAY" ]; then
   Xvfb :98 -screen 0 1600x1200x24 &
-  trap 'kill $!' EXIT
+  trap 'kill $! 2>/dev/null || true' EXIT
   export DISPLAY=:98
   while [ ! -e /tmp/.X11-unix/X98 ]; do sleep 0.2; done
 fi
