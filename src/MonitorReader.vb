@@ -43,7 +43,7 @@ Public Class MonitorReader
             b = stream.ReadByte()
             Do While b >= 0
                 line.Append(Chr(b))
-                If line.Length >= 2 AndAlso line.ToString.EndsWith(vbCrLf) Then
+                If b = 10 AndAlso line.Length >= 2 AndAlso line(line.Length - 2) = vbCr Then
                     RaiseEvent OnDataReceived(line.ToString(0, line.Length - 2))
                     line.Clear()
                 End If

@@ -91,10 +91,7 @@ unsigned int GetPrivateProfileStringA(const char *app, const char *key, const ch
     const char *sect_end, *val = def ? def : "", *val_end = val + strlen(val);
     size_t n;
     if (size == 0) { free(buf); return 0; }
-    if (buf && !find(buf, app, key, &sect_end, &val, &val_end)) {
-        val = def ? def : "";
-        val_end = val + strlen(val);
-    }
+    if (buf) find(buf, app, key, &sect_end, &val, &val_end); /* sets val only when found */
     n = val_end - val;
     if (n > size - 1) n = size - 1;
     memcpy(ret, val, n);
