@@ -14,5 +14,5 @@ if [ -z "$DISPLAY" ]; then
   while [ ! -e /tmp/.X11-unix/X98 ]; do sleep 0.2; done
 fi
 cd "$out"
-MONO_IOMAP=all mono "$(ls -d ~/.nuget/packages/nunit.consolerunner/*/tools | tail -1)/nunit3-console.exe" \
+MONO_IOMAP=all mono "$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/nunit.consolerunner/*/tools | tail -1)/nunit3-console.exe" \
   cqvalidate.Tests.dll --inprocess --noresult
