@@ -8,7 +8,6 @@ Imports System.Threading
 ''' </summary>
 Public Class MonitorReader
     Private client As TcpClient
-    Private readThread As Thread
 
     Public Event OnDataReceived As ClientHandlePacketData
 
@@ -20,7 +19,7 @@ Public Class MonitorReader
             client = Nothing
             Exit Sub
         End Try
-        readThread = New Thread(AddressOf ReadLoop)
+        Dim readThread As New Thread(AddressOf ReadLoop)
         readThread.IsBackground = True
         readThread.Start(client)
     End Sub
