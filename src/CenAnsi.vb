@@ -110,7 +110,7 @@ Module CenAnsi
     ''' Each band includes its lower bound: 3.5 gives A, 3.49 gives B, 0 gives F, and any negative
     ''' score gives NR.
     ''' </summary>
-    Public Function GetGrade(d As Double) As String
+    Public Function GetGrade(d As Double) As AnsiGrade
         Select Case d
             Case Is >= 3.5
                 GetGrade = A
