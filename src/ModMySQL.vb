@@ -46,7 +46,7 @@ Module ModMySQL
         Try
             Dim sqlConn As MySqlConnection
             ' The shared connection is reused only when conn is empty and gMySQLConn is set. An
-            ' explicit connection string always opens a new connection.
+            ' explicit connection string always opens a new connection, which the caller closes.
             If gMySQLConn IsNot Nothing And conn = "" Then
                 sqlConn = gMySQLConn
             Else
@@ -63,20 +63,22 @@ Module ModMySQL
     End Function
 
     Public Function mySQLExec(strSQL As String, Optional conn As String = "") As Long
+        Dim MySqlConn As MySqlConnection = Nothing
         Try
-            Dim MySqlConn As MySqlConnection
             MySqlConn = GetMySQLConn(conn)
             Dim MyCmd As New MySqlCommand(strSQL, MySqlConn)
             mySQLExec = MyCmd.ExecuteNonQuery()
         Catch ex As Exception
             ' -1 marks failure and is distinct from 0 rows affected.
             mySQLExec = -1
+        Finally
+            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
         End Try
     End Function
 
     Public Function mySQLGetStr(strSQL As String, Optional conn As String = "") As String
+        Dim MySqlConn As MySqlConnection = Nothing
         Try
-            Dim MySqlConn As MySqlConnection
             MySqlConn = GetMySQLConn(conn)
 
             Dim MyCmd As New MySqlCommand(strSQL, MySqlConn)
@@ -84,12 +86,14 @@ Module ModMySQL
         Catch ex As Exception
             ' Both a failure and a NULL or missing value give an empty string.
             mySQLGetStr = ""
+        Finally
+            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
         End Try
     End Function
 
     Public Function mySQLGetInt(strSQL As String, Optional conn As String = "") As Integer
+        Dim MySqlConn As MySqlConnection = Nothing
         Try
-            Dim MySqlConn As MySqlConnection
             MySqlConn = GetMySQLConn(conn)
             Dim MyCmd As New MySqlCommand(strSQL, MySqlConn)
             Dim result = MyCmd.ExecuteScalar()
@@ -100,12 +104,14 @@ Module ModMySQL
             mySQLGetInt = Convert.ToInt32(result)
         Catch ex As Exception
             mySQLGetInt = -1
+        Finally
+            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
         End Try
     End Function
 
     Public Function mySQLGetDate(strSQL As String, Optional conn As String = "") As Date
+        Dim MySqlConn As MySqlConnection = Nothing
         Try
-            Dim MySqlConn As MySqlConnection
             MySqlConn = GetMySQLConn(conn)
             Dim MyCmd As New MySqlCommand(strSQL, MySqlConn)
             ' Convert.ToDateTime of Nothing returns the default Date, so a missing row and a
@@ -113,6 +119,8 @@ Module ModMySQL
             mySQLGetDate = Convert.ToDateTime(MyCmd.ExecuteScalar())
         Catch ex As Exception
             mySQLGetDate = Nothing
+        Finally
+            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
         End Try
     End Function
 
@@ -130,6 +138,7 @@ Module ModMySQL
             MyConn.Close()
             mySQLTable = myTable
         Catch ex As MySqlException
+            MyConn.Close()
             mySQLTable = Nothing
         End Try
     End Function
@@ -141,7 +150,7 @@ Module ModMySQL
             MyConn.Open()
             MyConn.Close()
             myDBConnect = True
-        Catch ex As MySqlException
+        Catch ex As Exception
             myDBConnect = False
         End Try
     End Function
@@ -175,7 +184,7 @@ Module ModMySQL
             MyConn.Open()
             MyConn.Close()
             myTestDB = True
-        Catch ex As MySqlException
+        Catch ex As Exception
             myTestDB = False
         End Try
     End Function
@@ -189,7 +198,7 @@ Module ModMySQL
             ' The file is opened outside the Try, so a missing or unreadable file throws to the
             ' caller instead of returning -1.
             Using fstream As New System.IO.FileStream(DevImage, IO.FileMode.Open, IO.FileAccess.Read)
-                DeviceImage = New [Byte](CType(fstream.Length, Integer)) {}
+                DeviceImage = New [Byte](CType(fstream.Length, Integer) - 1) {}
                 fstream.Read(DeviceImage, 0, CType(fstream.Length, Integer))
                 mstream.Write(DeviceImage, 0, CType(fstream.Length, Integer))
             End Using
@@ -200,8 +209,8 @@ Module ModMySQL
         ' travel as the @ICON parameter.
         mySQL = mySQL & "WHERE id = " & DevId.ToString
 
+        Dim MySqlConn As MySqlConnection = Nothing
         Try
-            Dim MySqlConn As MySqlConnection
             MySqlConn = GetMySQLConn("")
 
             Dim MyCmd As New MySqlCommand(mySQL, MySqlConn)
@@ -213,6 +222,8 @@ Module ModMySQL
             SaveDeviceImage = MyCmd.ExecuteNonQuery()
         Catch ex As Exception
             SaveDeviceImage = -1
+        Finally
+            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
         End Try
 
 
@@ -231,8 +242,8 @@ Module ModMySQL
         mySQL = "UPDATE Reports SET Thumbnail = @ICON "
         mySQL = mySQL & "WHERE ReportID = " & RepID.ToString
 
+        Dim MySqlConn As MySqlConnection = Nothing
         Try
-            Dim MySqlConn As MySqlConnection
             MySqlConn = GetMySQLConn("")
 
             Dim MyCmd As New MySqlCommand(mySQL, MySqlConn)
@@ -242,6 +253,8 @@ Module ModMySQL
             UpdateThumbnail = MyCmd.ExecuteNonQuery()
         Catch ex As Exception
             UpdateThumbnail = -1
+        Finally
+            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
         End Try
 
 

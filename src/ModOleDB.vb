@@ -124,6 +124,7 @@ Module ModOleDB
 			msConn.Close()
 			msSQLTable = msTable
 		Catch ex As OleDbException
+			msConn.Close()
 			MessageBox.Show(ex.Message)
 			msSQLTable = Nothing
 		End Try
@@ -137,7 +138,7 @@ Module ModOleDB
 			msConn.Open()
 			msConn.Close()
 			DBConnect = True
-		Catch ex As OleDbException
+		Catch ex As Exception
 			Console.WriteLine(ex.Message)
 			DBConnect = False
 		End Try
@@ -172,7 +173,7 @@ Module ModOleDB
 			msConn.Open()
 			msConn.Close()
 			msTestDB = True
-		Catch ex As OleDbException
+		Catch ex As Exception
 			msTestDB = False
 		End Try
 	End Function

@@ -35,7 +35,7 @@ Module ModMSSQL
             Con.Open()
             Con.Close()
             Return True
-        Catch exc As SqlClient.SqlException
+        Catch exc As Exception
             Return False
         End Try
 
@@ -73,6 +73,7 @@ Module ModMSSQL
                 Try
                     sqlBulkCopy.WriteToServer(dt)
                 Catch ex As Exception
+                    Throw
                 End Try
             End Using
             msSQLBulkCopy = 0
@@ -149,6 +150,7 @@ Module ModMSSQL
             Con.Close()
             Return dtResult
         Catch exc As SqlClient.SqlException
+            Con.Close()
             MessageBox.Show(exc.Message)
             Return Nothing
         End Try
@@ -162,7 +164,7 @@ Module ModMSSQL
             Con.Open()
             Con.Close()
             Return True
-        Catch exc As SqlClient.SqlException
+        Catch exc As Exception
             Return False
         End Try
 

@@ -67,4 +67,47 @@ Public Class ModuleTests
         reader.Disconnect()
         peer.Stop()
     End Sub
+
+    <Test>
+    Public Sub GetGradeGivesTheGradeOfTheBand()
+        Assert.AreEqual(AnsiGrade.A, GetGrade(3.7))
+        Assert.AreEqual(AnsiGrade.B, GetGrade(2.5))
+        Assert.AreEqual(AnsiGrade.NR, GetGrade(-0.1))
+    End Sub
+
+    <Test>
+    Public Sub QueriesCloseTheConnectionsTheyOpen()
+        Dim sharedConn = gMySQLConn
+        Dim settings As String = Global.cqvalidate.My.MySettings.Default.ConnectionString
+        Try
+            gMySQLConn = Nothing
+            Global.cqvalidate.My.MySettings.Default.Item("ConnectionString") = settings & "Max Pool Size=1;Connection Timeout=2;"
+            For i = 1 To 2
+                Assert.AreEqual(0, SQLExec("DO 1"))
+                Assert.AreEqual("1", SQLGetStr("SELECT 1"))
+                Assert.AreEqual(1, SQLGetInt("SELECT 1"))
+                Assert.AreEqual(New Date(2026, 1, 2), SQLGetDate("SELECT DATE('2026-01-02')"))
+            Next
+            SaveDeviceImage(1, IniFile)
+            dtDevices = New DataTable
+            UpdateThumbnail(1, 1, New Bitmap(1, 1))
+            Assert.AreEqual(1, SQLGetInt("SELECT 1"), "image updates closed theirs")
+        Finally
+            dtDevices = Nothing
+            Global.cqvalidate.My.MySettings.Default.Item("ConnectionString") = settings
+            gMySQLConn = sharedConn
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub MalformedConnectionStringFailsTheConnectionTest()
+        Assert.IsFalse(TestDB("port=abc", DBMS.MySQL))
+        Dim settings As String = Global.cqvalidate.My.MySettings.Default.ConnectionString
+        Try
+            Global.cqvalidate.My.MySettings.Default.Item("ConnectionString") = "port=abc"
+            Assert.IsFalse(ModSQL.DBConnect(DBMS.MySQL))
+        Finally
+            Global.cqvalidate.My.MySettings.Default.Item("ConnectionString") = settings
+        End Try
+    End Sub
 End Class
