@@ -464,11 +464,12 @@ Public Class FormMain
 
         Dim stream As System.Net.Sockets.NetworkStream = Nothing
 
+        Dim client As New System.Net.Sockets.TcpClient()
         Try
-            Dim client As New System.Net.Sockets.TcpClient()
             client.Connect(ipAddress, port)
             stream = client.GetStream()
         Catch e As SocketException
+            client.Close()
         End Try
 
         Return stream
@@ -488,6 +489,7 @@ Public Class FormMain
             client.Connect(strScannerIP, Integer.Parse(strScannerPort.Trim))
             stream = client.GetStream()
         Catch ex As SocketException
+            client.Close()
             client = Nothing
         End Try
 
@@ -497,7 +499,7 @@ Public Class FormMain
             Exit Sub
         End If
         lblStatus.ForeColor = Color.Black
-        lblStatus.Text = My.Resources.Job_successfully_transferred_to_device
+        lblStatus.Text = ""
 
         OpenFileDialog1.Filter = "MICROSCAN JOBS(*.avp)|"
         OpenFileDialog1.FileName = "*.avp"
@@ -540,7 +542,7 @@ Public Class FormMain
         bPerformance = Not bPerformance
     End Sub
 
-    Private Sub PanelDatabaseConnect_Paint(sender As Object, e As PaintEventArgs) Handles PanelDatabaseConnect.Paint
+    Private Sub PanelDatabaseConnect_Click(sender As Object, e As EventArgs) Handles PanelDatabaseConnect.Click
         bPerformance = Not bPerformance
     End Sub
 

@@ -40,7 +40,7 @@ Module ModSQL
         SQL &= "INSERT INTO ReportData "
         SQL &= "(ReportID, ParameterName, Category, Sequence, ParameterValue) VALUES  "
         SQL &= ReportDataSQL(data.id, "Overall grade", 0, 1, data.grade) & ", " & Environment.NewLine
-        SQL &= ReportDataSQL(data.id, "Decoded text", 3, 5, data.dec.Replace("\", "\\")) & ", " & Environment.NewLine
+        SQL &= ReportDataSQL(data.id, "Decoded text", 3, 5, data.dec) & ", " & Environment.NewLine
         SQL &= ReportDataSQL(data.id, "Contrast", 3, 8, StringGradePercent(data.SymbolContrast, data.SymbolContrastP)) & ", " & Environment.NewLine
         SQL &= ReportDataSQL(data.id, "Modulation", 3, 9, data.Modulation) & ", " & Environment.NewLine
         SQL &= ReportDataSQL(data.id, "Reflectance margin", 3, 10, data.ReflectanceMargin) & ", " & Environment.NewLine
@@ -50,7 +50,7 @@ Module ModSQL
         SQL &= ReportDataSQL(data.id, "Unused EC", 3, 13, StringGradePercent(data.UnusedErrorCorrection, data.UnusedErrorCorrectionP)) & ", " & Environment.NewLine
         SQL &= ReportDataSQL(data.id, "Rmin", 3, 34, data.Rmin) & ", " & Environment.NewLine
         SQL &= ReportDataSQL(data.id, "Rmax", 3, 35, data.Rmax) & ", " & Environment.NewLine
-        SQL &= ReportDataSQL(data.id, "OCR text", 4, 1, data.OCRText.Replace("\", "\\")) & ", " & Environment.NewLine
+        SQL &= ReportDataSQL(data.id, "OCR text", 4, 1, data.OCRText) & ", " & Environment.NewLine
         SQL &= ReportDataSQL(data.id, "Text match", 4, 2, data.match) & "; " & Environment.NewLine
         SQLExec(SQL)
     End Sub
@@ -260,7 +260,7 @@ Module ModSQL
     End Function
 
     Public Function SQLStrReplace(x As String) As Object
-        Return x.Replace("\", "\\").Replace("'", "''").Replace("%", "\%")
+        Return x.Replace("\", "\\").Replace("'", "''")
     End Function
 
     Public Function StringDBNull(x As Object) As String
@@ -278,7 +278,7 @@ Module ModSQL
                           userid.ToString & ", " &
                           "'" & strDB & "', " &
                           "'" & strHost & "', " &
-                          "'" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "') ")
+                          "'" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) & "') ")
     End Sub
 
     Public Function dtMaxInt(dt As DataTable, fld As String) As Integer
@@ -462,14 +462,14 @@ Module ModSQL
     Public Function GetMeasureVal(OverallGrade As String) As Double
         Dim grade As String = OverallGrade.Trim.ToLower
         GetMeasureVal = -1
-        If OverallGrade.StartsWith("PASS") Then
+        If grade.StartsWith("pass") Then
             Return 4
-        ElseIf OverallGrade.StartsWith("FAIL") Then
+        ElseIf grade.StartsWith("fail") Then
             Return 0
         Else
             If grade.Length >= 3 Then
                 If grade.Substring(0, 3) = "dpm" Then
-                    grade = OverallGrade.Substring(3, (OverallGrade.Length - 3))
+                    grade = grade.Substring(3, (grade.Length - 3))
                 End If
             End If
             grade = grade.Replace(" ", "/")

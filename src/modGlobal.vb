@@ -170,7 +170,7 @@ Module modGlobal
     End Sub
     Private Sub dashboard_UIThreadException(sender As Object, t As ThreadExceptionEventArgs)
         Try
-            File.WriteAllText("st" + Now.ToString("yyyyMMdd_hhmmss") + ".txt", t.Exception.StackTrace)
+            File.WriteAllText("st" + Now.ToString("yyyyMMdd_HHmmss") + ".txt", t.Exception.StackTrace)
         Catch
             Try
                 MessageBox.Show("Fatal Windows Forms Error", "Fatal Windows Forms Error", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Stop)
@@ -189,7 +189,7 @@ Module modGlobal
             ' Write error details to file with ending date and time
             Dim errorText As String = "An application error occurred. Please contact the adminstrator with the following information:" & vbLf & vbLf
             errorText &= ex.Message & vbLf & vbLf & "Stack Trace:" & vbLf & ex.StackTrace
-            File.WriteAllText("st" + Now.ToString("yyyyMMdd_hhmmss") + ".txt", errorText)
+            File.WriteAllText("st" + Now.ToString("yyyyMMdd_HHmmss") + ".txt", errorText)
             Dim msg As String = Now.ToShortDateString
         Catch ex As Exception
             Try

@@ -70,7 +70,7 @@ Module restapi
 
                     Dim imgstream As New MemoryStream(imgbytes)
 
-                    Dim byteData(imgstream.Length) As Byte
+                    Dim byteData(imgstream.Length - 1) As Byte
                     imgstream.Read(byteData, 0, imgstream.Length)
                     If save Then
                         IO.File.WriteAllBytes(MaxId.ToString & "_" & imgname & ".png", byteData)
