@@ -46,7 +46,7 @@ Module ModMySQL
         Try
             Dim sqlConn As MySqlConnection
             ' The shared connection is reused only when conn is empty and gMySQLConn is set. An
-            ' explicit connection string always opens a new connection, which the caller closes.
+            ' explicit connection string always opens a new connection, which ReleaseMySQLConn closes.
             If gMySQLConn IsNot Nothing And conn = "" Then
                 sqlConn = gMySQLConn
             Else
@@ -62,6 +62,13 @@ Module ModMySQL
 
     End Function
 
+    ''' <summary>
+    ''' Closes a connection that GetMySQLConn opened for one call; the shared one stays open.
+    ''' </summary>
+    Private Sub ReleaseMySQLConn(sqlConn As MySqlConnection)
+        If sqlConn IsNot gMySQLConn Then sqlConn?.Close()
+    End Sub
+
     Public Function mySQLExec(strSQL As String, Optional conn As String = "") As Long
         Dim MySqlConn As MySqlConnection = Nothing
         Try
@@ -72,7 +79,7 @@ Module ModMySQL
             ' -1 marks failure and is distinct from 0 rows affected.
             mySQLExec = -1
         Finally
-            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
+            ReleaseMySQLConn(MySqlConn)
         End Try
     End Function
 
@@ -87,7 +94,7 @@ Module ModMySQL
             ' Both a failure and a NULL or missing value give an empty string.
             mySQLGetStr = ""
         Finally
-            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
+            ReleaseMySQLConn(MySqlConn)
         End Try
     End Function
 
@@ -105,7 +112,7 @@ Module ModMySQL
         Catch ex As Exception
             mySQLGetInt = -1
         Finally
-            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
+            ReleaseMySQLConn(MySqlConn)
         End Try
     End Function
 
@@ -120,7 +127,7 @@ Module ModMySQL
         Catch ex As Exception
             mySQLGetDate = Nothing
         Finally
-            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
+            ReleaseMySQLConn(MySqlConn)
         End Try
     End Function
 
@@ -223,7 +230,7 @@ Module ModMySQL
         Catch ex As Exception
             SaveDeviceImage = -1
         Finally
-            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
+            ReleaseMySQLConn(MySqlConn)
         End Try
 
 
@@ -254,7 +261,7 @@ Module ModMySQL
         Catch ex As Exception
             UpdateThumbnail = -1
         Finally
-            If MySqlConn IsNot gMySQLConn Then MySqlConn?.Close()
+            ReleaseMySQLConn(MySqlConn)
         End Try
 
 
