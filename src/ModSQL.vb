@@ -304,13 +304,13 @@ Module ModSQL
     Public Function GetDbConn(dbms As Integer, dbserver As String, dbport As String, dbname As String, dbuser As String, dbpass As String) As String
         Dim conn As String
         Select Case dbms
-            Case 0
+            Case ModSQL.DBMS.MySQL
                 If dbname.Trim.Length > 0 Then
                     conn = "server=" + dbserver + ";port=" + dbport + ";uid=" + dbuser + ";pwd=" + dbpass + ";database=" + dbname + ";DefaultCommandTimeout=120;"
                 Else
                     conn = "server=" + dbserver + ";port=" + dbport + ";uid=" + dbuser + ";pwd=" + dbpass + ";DefaultCommandTimeout=120;"
                 End If
-            Case 1
+            Case ModSQL.DBMS.MSSQL
                 If (dbuser.Length > 0) Then
                     If dbname.Trim.Length > 0 Then
                         conn = "Server=" + dbserver + ";Uid=" + dbuser + ";Pwd=" + dbpass + ";Database=" + dbname + ";"
@@ -324,7 +324,7 @@ Module ModSQL
                         conn = "Server=" + dbserver + ";Trusted_Connection=True;"
                     End If
                 End If
-            Case 2
+            Case ModSQL.DBMS.OLEDB
                 conn = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + dbname + ";"
             Case Else
                 conn = ""
