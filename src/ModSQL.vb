@@ -448,7 +448,6 @@ Module ModSQL
         Return rtn
     End Function
     Public Function GetMeasureGrad(OverallGrade As String) As AnsiGrade
-        OverallGrade.Trim.ToLower()
         Dim mval As Double = GetMeasureVal(OverallGrade)
         GetMeasureGrad = AnsiGrade.NR
         If (mval >= 0) And (mval < 0.5) Then GetMeasureGrad = AnsiGrade.F

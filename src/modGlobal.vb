@@ -232,12 +232,7 @@ Module modGlobal
     End Function
 
     Public Function ReplaceNewline(ByVal x As String) As String
-        Dim s As String
-
-        s = x.Replace(vbCrLf, "<CR><LF>").Replace(vbLf, "<LF>").Replace(vbCr, "<CR>")
-
-        Return s
-
+        Return x.Replace(vbCrLf, "<CR><LF>").Replace(vbLf, "<LF>").Replace(vbCr, "<CR>")
     End Function
 
     Public Function decodeCipher(ByVal cipherText As String) As String
@@ -261,12 +256,8 @@ Module modGlobal
     End Function
 
     Public Function encodeCipher(ByVal plainText As String, password As String) As String
-        Dim chipherText As String
-
         Dim crypt As New simple3des(password)
-        chipherText = crypt.EncryptData(plainText)
-
-        Return chipherText
+        Return crypt.EncryptData(plainText)
     End Function
 
     'test the validator connection; the next test waits ConnTimeout seconds from now

@@ -69,12 +69,7 @@ Module ModMSSQL
             Dim target_tablename = "dbo." & tablename
             Using sqlBulkCopy As SqlClient.SqlBulkCopy = New SqlClient.SqlBulkCopy(Con)
                 sqlBulkCopy.DestinationTableName = target_tablename
-
-                Try
-                    sqlBulkCopy.WriteToServer(dt)
-                Catch ex As Exception
-                    Throw
-                End Try
+                sqlBulkCopy.WriteToServer(dt)
             End Using
             msSQLBulkCopy = 0
         Catch ex As Exception

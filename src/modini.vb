@@ -6,18 +6,15 @@ Module modini
     Private Declare Ansi Function INI_GetPrivateProfileString Lib "kernel32.dll" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As Text.StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Public Sub INI_Write(ByRef strBereich As String, ByRef strKey As String, ByRef strWert As String, ByRef strIniDatei As String)
         On Error Resume Next
-        Dim x As New Integer
-
-        x = INI_WritePrivateProfileString(strBereich, strKey, strWert, strIniDatei)
+        INI_WritePrivateProfileString(strBereich, strKey, strWert, strIniDatei)
     End Sub
 
     Public Function INI_Read(ByRef strBereich As String, ByRef strKey As String, ByRef strIniDatei As String) As String
         On Error Resume Next
-        Dim x As New Integer
         Static strStringWert As Text.StringBuilder
 
         strStringWert = New Text.StringBuilder(200)
-        x = INI_GetPrivateProfileString(strBereich, strKey, "", strStringWert, 200, strIniDatei)
+        INI_GetPrivateProfileString(strBereich, strKey, "", strStringWert, 200, strIniDatei)
         Return strStringWert.ToString()
     End Function
 

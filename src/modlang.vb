@@ -4,9 +4,6 @@ Imports System.Threading
 Module modlang
 
     Sub loadLang(ByVal myLang As String, ByVal myCulture As String)
-        Dim currlang As String = CultureInfo.CurrentCulture.TwoLetterISOLanguageName
-
-        Dim newCulInfo = New CultureInfo(myLang)
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(myLang)
         Thread.CurrentThread.CurrentCulture = New CultureInfo(myCulture)
 
