@@ -2,7 +2,6 @@ Imports System.Globalization
 Imports System.IO
 
 Module ModSQL
-#Disable Warning SYSLIB0021 ' Type or member is obsolete
     Public dtDevices As DataTable
     Public dtusers As DataTable
     Public dtlicenses As DataTable
@@ -17,7 +16,6 @@ Module ModSQL
     Public DevicesSyncing As Boolean = False
     Public ReportsOrder(20) As SortOrder
     Public ReportsOrderField(20) As String
-#Enable Warning SYSLIB0021 ' Type or member is obsolete
     Enum DBMS
         None = -1
         MySQL = 0
@@ -82,9 +80,7 @@ Module ModSQL
                     Return False
                 End If
             Case DBMS.MSSQL
-#Disable Warning SYSLIB0021 ' Type or member is obsolete
                 ModMSSQL.gMSSQLConn = ModMSSQL.globalMSConn()
-#Enable Warning SYSLIB0021 ' Type or member is obsolete
                 If ModMSSQL.gMSSQLConn Is Nothing Then
                     Return True
                 Else
