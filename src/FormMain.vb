@@ -367,7 +367,7 @@ Public Class FormMain
         listener = New HttpListener()
         ' The "+" host binds every host name on port 8080. HttpListener needs a URL reservation or
         ' elevated rights for this; if Start fails, the Catch ends the loop with no message.
-        listener.Prefixes.Add("http://+:" + Port.ToString() + "/CQValidate/")
+        listener.Prefixes.Add("http://+:" + Port.ToString() + "/" + basePath + "/")
         Try
 
             listener.Start()
