@@ -92,7 +92,7 @@ Public Class FormMain
 
             tstart = DateTimeOffset.UtcNow.ToUnixTimeMilliseconds()
             Dim vd As ValidateData = New ValidateData
-            Dim decd As String
+            Dim ocrClean As String
             Dim strs() As String = Message.Split(";")
 
             ' Messages with fewer than two fields change no counter and save nothing, but the
@@ -127,9 +127,9 @@ Public Class FormMain
                 ' The OCR text is compared with the decoded value after removing parentheses and
                 ' spaces. For example, OCR "(01) 0401 2345" becomes "0104012345" and matches a
                 ' decoded "0104012345".
-                decd = vd.OCRText.Replace("(", "")
-                decd = decd.Replace(")", "")
-                decd = decd.Replace(" ", "")
+                ocrClean = vd.OCRText.Replace("(", "")
+                ocrClean = ocrClean.Replace(")", "")
+                ocrClean = ocrClean.Replace(" ", "")
 
 
                 ScanCount += 1
@@ -146,7 +146,7 @@ Public Class FormMain
                     ' Convert.ToInt32 throws on other text. The panel turns green only when both
                     ' are above zero.
                     If Convert.ToInt32(lblGrade.Text) > 0 And Convert.ToInt32(vd.match) > 0 Then PanelGrade.BackColor = Color.ForestGreen
-                    If vd.dec.Trim = decd.Trim Then
+                    If vd.dec.Trim = ocrClean.Trim Then
                         TextCount += 1
                         PanelTextCheck.BackColor = Color.ForestGreen
                     Else
