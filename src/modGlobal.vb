@@ -190,7 +190,6 @@ Module modGlobal
             Dim errorText As String = "An application error occurred. Please contact the adminstrator with the following information:" & vbLf & vbLf
             errorText &= ex.Message & vbLf & vbLf & "Stack Trace:" & vbLf & ex.StackTrace
             File.WriteAllText("st" + Now.ToString("yyyyMMdd_HHmmss") + ".txt", errorText)
-            Dim msg As String = Now.ToShortDateString
         Catch ex As Exception
             Try
             Finally
